@@ -656,7 +656,7 @@ Public Class fclsMain
         End If
 
         'set additional lines
-        Array.Resize(WriteLines, ReadLines.Length + 4)
+        Array.Resize(WriteLines, ReadLines.Length + 3)
 
         'find first blank entry  
         For loop1 = 0 To ReadLines.Length - 1
@@ -672,7 +672,7 @@ Public Class fclsMain
         Array.Copy(ReadLines, 0, WriteLines, 0, blankLineStart)
 
         'Copy the rest
-        Array.Copy(ReadLines, blankLineStart + 1, WriteLines, blankLineStart + 4, WriteLines.Length - blankLineStart - 5)
+        Array.Copy(ReadLines, blankLineStart + 1, WriteLines, blankLineStart + 4, WriteLines.Length - blankLineStart - 4)
         'Set our new line(s)
 
         strPitch = Format(PitchToRadian(Me.numHudView.Value), "#0.00")
@@ -871,7 +871,7 @@ Public Class fclsMain
         End If
 
         'set additional lines
-        Array.Resize(WriteLines, ReadLines.Length + 4)
+        Array.Resize(WriteLines, ReadLines.Length + 3)
 
         'find first blank entry  
         For loop1 = 0 To ReadLines.Length - 1
@@ -885,7 +885,7 @@ Public Class fclsMain
         Array.Copy(ReadLines, 0, WriteLines, 0, blankLineStart)
 
         'Copy the rest
-        Array.Copy(ReadLines, blankLineStart + 1, WriteLines, blankLineStart + 4, WriteLines.Length - blankLineStart - 5)
+        Array.Copy(ReadLines, blankLineStart + 1, WriteLines, blankLineStart + 4, WriteLines.Length - blankLineStart - 4)
         'Set our new line(s)
 
         WriteLines(blankLineStart) = ""
@@ -1059,7 +1059,7 @@ Public Class fclsMain
         End If
 
         'set additional lines
-        Array.Resize(WriteLines, ReadLines.Length + 4)
+        Array.Resize(WriteLines, ReadLines.Length + 3)
 
         'find first blank entry  
         For loop1 = 0 To ReadLines.Length - 1
@@ -1073,7 +1073,7 @@ Public Class fclsMain
         Array.Copy(ReadLines, 0, WriteLines, 0, blankLineStart)
 
         'Copy the rest
-        Array.Copy(ReadLines, blankLineStart + 1, WriteLines, blankLineStart + 4, WriteLines.Length - blankLineStart - 5)
+        Array.Copy(ReadLines, blankLineStart + 1, WriteLines, blankLineStart + 4, WriteLines.Length - blankLineStart - 4)
         'Set our new line(s)
 
         WriteLines(blankLineStart) = ""
