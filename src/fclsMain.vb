@@ -245,7 +245,7 @@ Public Class fclsMain
             Ver = FVI.ProductVersion
             MajorPart = FVI.ProductMajorPart
             MinorPart = FVI.ProductMinorPart
-            Build = FVI.PrivateBuild
+            Build = Val(FVI.PrivateBuild)
             ' Example: product version 4.33 gives FoundKeyName "4.33", the first subkey
             ' FalconCurTheater tries. When the exe is missing, MajorPart, Build and FoundKeyName
             ' keep their earlier values.
@@ -351,9 +351,8 @@ Public Class fclsMain
         ' both keep what they held.
         If Not blnFalconFound Then Exit Sub
         If File.Exists(TDF) Then
-            ' This FileStream constructor opens the file for reading and writing, so theater.lst
-            ' must be writable.
-            Dim fs As New FileStream(TDF, FileMode.Open)
+            ' Opened for reading only, so a theater.lst the user cannot write is still read.
+            Dim fs As New FileStream(TDF, FileMode.Open, FileAccess.Read)
             Dim sr As New StreamReader(fs)
             ' arrTdf always ends one slot past the last line read. That trailing Nothing slot
             ' builds a path ending in "\data\", which File.Exists rejects.
@@ -404,7 +403,7 @@ Public Class fclsMain
                 ' i tracks the last slot of arrTheaters and is raised once per added theater, so
                 ' the two stay in step.
                 i = i + 1
-                Dim fs As New FileStream(tmpDir, FileMode.Open)
+                Dim fs As New FileStream(tmpDir, FileMode.Open, FileAccess.Read)
                 Dim sr As New StreamReader(fs)
                 Try
                     Do Until sr.EndOfStream

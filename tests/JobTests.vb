@@ -19,6 +19,15 @@ Public Class JobTests
             ' Korea's art folder is fixed, whatever its .tdf names.
             Assert.Equal(dir & "\data\art\", form.artdir)
         End Using
+        ' The theater files may be open for reading elsewhere, and an exe's private build empty.
+        File.Copy(GetType(fclsMain).Assembly.Location, Path.Combine(dir, "Bin", "x86", "Falcon BMS.exe"), True)
+        Using lst As New FileStream(Path.Combine(dir, "Data", "Terrdata", "theaterdefinition", "theater.lst"), FileMode.Open, FileAccess.Read, FileShare.Read),
+              tdf As New FileStream(Path.Combine(dir, "data", "Terrdata", "theaterdefinition", "korea.tdf"), FileMode.Open, FileAccess.Read, FileShare.Read),
+              form = Install.Open(shown)
+            Assert.Empty(shown)
+            Assert.Equal("1.3.0.0.0", form.lblVersion.Text)
+            Assert.Equal(dir & "\data\art\", form.artdir)
+        End Using
     End Sub
 
     <Fact>
