@@ -51,8 +51,7 @@ Public Class fclsMain
         Call SelFalconLoc()
         Call FalconVer()
         Call FalconCurTheater()
-        ' ReadTdf still gates on the blnFalconFound that FalconLoc left at load. Browsing does not
-        ' change it.
+        ' ReadTdf gates on blnFalconFound, which a chosen file that exists sets.
         Call SetThrDirs()
     End Sub
     Private Sub btnGoPitch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGoPitch.Click
@@ -216,6 +215,7 @@ Public Class fclsMain
         If OFD.ShowDialog = Windows.Forms.DialogResult.OK Then
             strFile = OFD.FileName
             If File.Exists(strFile) Then
+                blnFalconFound = True
                 intLast = strFile.LastIndexOf("\")
                 strCopy = ""
                 Try

@@ -41,6 +41,12 @@ Public Class JobTests
             Assert.Equal("Korea", form.lblCurTheater.Text)
             Assert.Equal(other & "\data\art\", form.artdir)
         End Using
+        ' An install not found at start, as it moved, is read in full once chosen.
+        Install.Register("4.33", dir & "-moved", "Balkans")
+        Using form = Install.Open()
+            Install.Answer(AddressOf form.btnBrowse.PerformClick, fileName:=other & "\Launcher.exe")
+            Assert.Equal(other & "\data\Add-On Balkans\art\", form.artdir)
+        End Using
     End Sub
 
     <Fact>
