@@ -654,13 +654,15 @@ Public Class fclsMain
             objReader.Dispose()
         End If
 
+        ' A file with no empty line gets one at its end (Nothing counts as empty), so the block
+        ' goes after its last line and no line is lost.
+        If Array.IndexOf(ReadLines, "") < 0 Then Array.Resize(ReadLines, ReadLines.Length + 1)
+
         'set additional lines
         Array.Resize(WriteLines, ReadLines.Length + 3)
 
         'find first blank entry  
         For loop1 = 0 To ReadLines.Length - 1
-            ' blankLineStart stays 0 when no line is empty, so the block is written from index 0
-            ' on.
             If ReadLines(loop1) = "" Then
                 blankLineStart = loop1
                 Exit For
@@ -869,6 +871,10 @@ Public Class fclsMain
             objReader.Dispose()
         End If
 
+        ' A file with no empty line gets one at its end (Nothing counts as empty), so the block
+        ' goes after its last line and no line is lost.
+        If Array.IndexOf(ReadLines, "") < 0 Then Array.Resize(ReadLines, ReadLines.Length + 1)
+
         'set additional lines
         Array.Resize(WriteLines, ReadLines.Length + 3)
 
@@ -1056,6 +1062,10 @@ Public Class fclsMain
             objReader.Close()
             objReader.Dispose()
         End If
+
+        ' A file with no empty line gets one at its end (Nothing counts as empty), so the block
+        ' goes after its last line and no line is lost.
+        If Array.IndexOf(ReadLines, "") < 0 Then Array.Resize(ReadLines, ReadLines.Length + 1)
 
         'set additional lines
         Array.Resize(WriteLines, ReadLines.Length + 3)

@@ -44,6 +44,12 @@ Module Install
         Return Path.Combine(dir, "data", "art", "ckptart", folder, "3dckpit.dat")
     End Function
 
+    ''' <summary>Gives f15 a 3dckpit.dat with no empty line, and returns its path.</summary>
+    Function NoBlankLine(ByVal dir As String) As String
+        File.WriteAllText(Ckpt(dir, "f15"), "// first" & vbCrLf & "eyepoint_z -0.4;")
+        Return Ckpt(dir, "f15")
+    End Function
+
     ''' <summary>
     ''' Runs the action while a user answers each message box with the button named reply (OK when
     ''' it has none) and types fileName into a file dialog. Returns the texts of the message boxes.

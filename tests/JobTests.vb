@@ -59,6 +59,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub GoPitch_AddsTheBlockOrChangesTheLine()
+        Dim f15 As String = Install.NoBlankLine(dir)
         Using form = Install.Open()
             form.numHudView.Value = 12.5D
             Assert.Equal({"All HUD pitch set."}, Install.Answer(AddressOf form.btnGoPitch.PerformClick))
@@ -66,28 +67,33 @@ Public Class JobTests
         Assert.Equal({"// Stand-in cockpit settings of the default cockpit.", "cockpit_scale 1.0;", "", "//HUD only view, position", "hudview_pitch 12.5;", "", "eyepoint_z -0.5;"},
                      File.ReadAllLines(Install.Ckpt(dir, "")))
         Assert.Equal("hudview_pitch 12.5;", File.ReadAllLines(Install.Ckpt(dir, "f16"))(3))
+        Assert.Equal({"// first", "eyepoint_z -0.4;", "", "//HUD only view, position", "hudview_pitch 12.5;"}, File.ReadAllLines(f15))
         ' A cockpit folder without the file gets none.
         Assert.False(File.Exists(Install.Ckpt(dir, "a10")))
     End Sub
 
     <Fact>
     Public Sub GoFov_WritesTheFovBox()
+        Dim f15 As String = Install.NoBlankLine(dir)
         Using form = Install.Open()
             form.numFov.Value = 90
             Assert.Equal({"All HUD FOV set."}, Install.Answer(AddressOf form.btnGoFov.PerformClick))
         End Using
         Assert.Contains("hudview_fov 90;", File.ReadAllLines(Install.Ckpt(dir, "")))
         Assert.Equal("hudview_fov 90;", File.ReadAllLines(Install.Ckpt(dir, "f16"))(4))
+        Assert.Equal({"// first", "eyepoint_z -0.4;", "", "//HUD only view, FOV", "hudview_fov 90;"}, File.ReadAllLines(f15))
     End Sub
 
     <Fact>
     Public Sub GoTint_WritesTheChosenTint()
+        Dim f15 As String = Install.NoBlankLine(dir)
         Using form = Install.Open()
             form.cboTint.SelectedIndex = 2
             Assert.Equal({"All HUD Tint set."}, Install.Answer(AddressOf form.btnGoTint.PerformClick))
         End Using
         Assert.Contains("hudview_tint_color 50000000;", File.ReadAllLines(Install.Ckpt(dir, "")))
         Assert.Equal("hudview_tint_color 50000000;", File.ReadAllLines(Install.Ckpt(dir, "f16"))(5))
+        Assert.Equal({"// first", "eyepoint_z -0.4;", "", "//HUD only view, Tint color", "hudview_tint_color 50000000;"}, File.ReadAllLines(f15))
     End Sub
 
     ''' <summary>
