@@ -554,14 +554,15 @@ Public Class fclsMain
 
         'check if 3dckpit.dat exists in selected dir
         If Not File.Exists(ckptFile) Then
-            ' Yes switches to <falcon>\data\art\ckptart\ without checking that this folder or its
-            ' 3dckpit.dat exists. No makes the routine return False.
+            ' Yes switches to <falcon>\data\art\ckptart\, and returns False when that folder is
+            ' missing too. No makes the routine return False.
             Dim rslt = MessageBox.Show("File not found in dir." & vbNewLine & "Reverting back to  default dir.", "Caution", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If rslt = DialogResult.No Then
                 Return False
             Else
                 ckptDir = strFalconDir & "\data\art\ckptart\"
                 ckptFile = ckptDir & "3dckpit.dat"
+                If Not Directory.Exists(ckptDir) Then Return False
             End If
         End If
 
@@ -600,8 +601,8 @@ Public Class fclsMain
 
         Next
 
-        ' True only means the user did not decline the fallback. Write errors are shown in their
-        ' own box and do not change the result.
+        ' True only means the user did not decline a fallback folder that exists. Write errors are
+        ' shown in their own box and do not change the result.
         Return True
 
     End Function
@@ -789,6 +790,7 @@ Public Class fclsMain
             Else
                 ckptDir = strFalconDir & "\data\art\ckptart\"
                 ckptFile = ckptDir & "3dckpit.dat"
+                If Not Directory.Exists(ckptDir) Then Return False
             End If
         End If
 
@@ -983,6 +985,7 @@ Public Class fclsMain
             Else
                 ckptDir = strFalconDir & "\data\art\ckptart\"
                 ckptFile = ckptDir & "3dckpit.dat"
+                If Not Directory.Exists(ckptDir) Then Return False
             End If
         End If
 

@@ -60,7 +60,10 @@ Public Class RuleTests
             Assert.Equal({question}, Install.Answer(AddressOf form.btnGoPitch.PerformClick, "No"))
             Assert.Equal(before, files.Select(AddressOf File.ReadAllText))
             Assert.Equal({question, "All HUD pitch set."}, Install.Answer(AddressOf form.btnGoPitch.PerformClick, "Yes"))
+            Assert.Contains("hudview_pitch 5.0;", File.ReadAllLines(Install.Ckpt(dir, "")))
+            ' With the default folder missing too, nothing is set.
+            Directory.Delete(Path.GetDirectoryName(Install.Ckpt(dir, "")), True)
+            Assert.Equal({question, question, question}, Install.Answer(AddressOf form.btnGoAll.PerformClick, "Yes"))
         End Using
-        Assert.Contains("hudview_pitch 5.0;", File.ReadAllLines(Install.Ckpt(dir, "")))
     End Sub
 End Class
