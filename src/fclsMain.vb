@@ -467,7 +467,7 @@ Public Class fclsMain
                             'check if -art- exists in dir
                             Dim chkStr As String = ""
                             If arrTheaters(i).artdir.Length > 4 Then
-                                chkStr = Mid(arrTheaters(i).artdir, arrTheaters(i).artdir.Length - 4, 4)
+                                chkStr = Mid(arrTheaters(i).artdir, arrTheaters(i).artdir.Length - 3, 4)
                             ElseIf arrTheaters(i).artdir.Length <= 4 Then
                                 chkStr = Mid(arrTheaters(i).artdir, arrTheaters(i).artdir.Length - 3, 3)
                             End If
