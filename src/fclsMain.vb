@@ -170,21 +170,17 @@ Public Class fclsMain
                 End If
             End Try
         Loop
-        Dim dinoDir As Object = strFalconDir
         Me.strFalconDir = strFalconDir
-        Dim dinoExe As String = Me.strFalconDir & "\Launcher.exe"
+        Dim strExe As String = Me.strFalconDir & "\Launcher.exe"
         ' Launcher.exe is checked before F4-BMS.exe. blnFalconFound gates ReadTdf, so when neither
         ' file is found no theater dirs are read.
-        If File.Exists(dinoExe) Then
-            dinoDir = dinoExe
+        If File.Exists(strExe) Then
             blnFalconFound = True
         Else
-            dinoExe = Me.strFalconDir & "\F4-BMS.exe"
-            If File.Exists(dinoExe) Then
-                dinoDir = dinoExe
+            strExe = Me.strFalconDir & "\F4-BMS.exe"
+            If File.Exists(strExe) Then
                 blnFalconFound = True
             Else
-                dinoDir = strFalconDir
                 blnFalconFound = False
             End If
         End If
