@@ -121,7 +121,7 @@ Public Class fclsMain
     End Sub
     Private Sub SetVersion()
         Dim UpdaterVersion As String = Application.ProductVersion
-        Dim strName As Object
+        Dim strName As String
         strName = "Set HUD only view. " & UpdaterVersion & " created by Lorvalia"
         Me.Text = strName
     End Sub
@@ -190,7 +190,7 @@ Public Class fclsMain
     End Sub
     Private Sub SelFalconLoc()
         Dim OFD As New OpenFileDialog()
-        Dim strFile As Object
+        Dim strFile As String
         Dim strCopy As String
         Dim intLast As Integer
         With OFD
@@ -636,7 +636,7 @@ Public Class fclsMain
     Private Sub AddPitchLine(ByVal fName As String)
         Array.Resize(ReadLines, 0)
         Dim loop1, blankLineStart As Integer
-        Dim writeFile As Object
+        Dim writeFile As StreamWriter
         Dim addLine, strNew, strPitch As String
 
         If File.Exists(fName) Then
@@ -709,7 +709,7 @@ Public Class fclsMain
     Private Sub ChangePitchLine(ByVal fName As String, ByVal Nr As Integer)
         Array.Resize(ReadLines, 0)
         Dim loop1 As Integer
-        Dim writeFile As Object
+        Dim writeFile As StreamWriter
         Dim addLine, strNew, strPitch As String
 
         If File.Exists(fName) Then
@@ -856,7 +856,7 @@ Public Class fclsMain
     Private Sub AddFovLine(ByVal fName As String)
         Array.Resize(ReadLines, 0)
         Dim loop1, blankLineStart As Integer
-        Dim writeFile As Object
+        Dim writeFile As StreamWriter
         Dim addLine As String
         If File.Exists(fName) Then
             'Read lines from file
@@ -923,7 +923,7 @@ Public Class fclsMain
     Private Sub ChangeFovLine(ByVal fName As String, ByVal Nr As Integer)
         Array.Resize(ReadLines, 0)
         Dim loop1 As Integer
-        Dim writeFile As Object
+        Dim writeFile As StreamWriter
         Dim addLine As String
 
         If File.Exists(fName) Then
@@ -1049,7 +1049,7 @@ Public Class fclsMain
     Private Sub AddTintLine(ByVal fName As String)
         Array.Resize(ReadLines, 0)
         Dim loop1, blankLineStart As Integer
-        Dim writeFile As Object
+        Dim writeFile As StreamWriter
         Dim addLine As String
         If File.Exists(fName) Then
             'Read lines from file
@@ -1115,7 +1115,7 @@ Public Class fclsMain
     Private Sub ChangeTintLine(ByVal fName As String, ByVal Nr As Integer)
         Array.Resize(ReadLines, 0)
         Dim loop1 As Integer
-        Dim writeFile As Object
+        Dim writeFile As StreamWriter
         Dim addLine As String
 
         If File.Exists(fName) Then
