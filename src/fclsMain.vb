@@ -191,7 +191,6 @@ Public Class fclsMain
     Private Sub SelFalconLoc()
         Dim OFD As New OpenFileDialog()
         Dim strFile As String
-        Dim strCopy As String
         Dim intLast As Integer
         With OFD
             .Title = "Point to Launcher.exe"
@@ -213,13 +212,11 @@ Public Class fclsMain
             If File.Exists(strFile) Then
                 blnFalconFound = True
                 intLast = strFile.LastIndexOf("\")
-                strCopy = ""
                 Try
                     ' Example: for "C:\Sim\Launcher.exe" the last "\" is at index 6, so Mid(…, 1,
                     ' 6) gives "C:\Sim" with no trailing backslash, matching how the paths below
                     ' are built. Any .exe is accepted, and only its folder is kept.
                     strFalconDir = Mid(strFile, 1, intLast)
-                    strCopy = Mid(strFile, intLast + 1, strFile.Length)
                 Catch
                     strFalconDir = ""
                 End Try
@@ -637,7 +634,7 @@ Public Class fclsMain
         Array.Resize(ReadLines, 0)
         Dim loop1, blankLineStart As Integer
         Dim writeFile As StreamWriter
-        Dim addLine, strNew, strPitch As String
+        Dim addLine, strNew As String
 
         If File.Exists(fName) Then
             'Read lines from file
@@ -673,7 +670,6 @@ Public Class fclsMain
         Array.Copy(ReadLines, blankLineStart + 1, WriteLines, blankLineStart + 4, WriteLines.Length - blankLineStart - 4)
         'Set our new line(s)
 
-        strPitch = Format(PitchToRadian(Me.numHudView.Value), "#0.00")
         ' The file gets degrees with one decimal, e.g. 5 becomes "hudview_pitch 5.0;". The "."
         ' comes from the culture set in Load.
         strNew = Format(Me.numHudView.Value, "#0.0")
@@ -710,7 +706,7 @@ Public Class fclsMain
         Array.Resize(ReadLines, 0)
         Dim loop1 As Integer
         Dim writeFile As StreamWriter
-        Dim addLine, strNew, strPitch As String
+        Dim addLine, strNew As String
 
         If File.Exists(fName) Then
             'Read lines from file
@@ -727,7 +723,6 @@ Public Class fclsMain
 
         'Set our new line(s)
 
-        strPitch = Format(PitchToRadian(Me.numHudView.Value), "#0.00")
         strNew = Format(Me.numHudView.Value, "#0.0")
         ' Nr came from a separate read of the same file, so it must still point at the key line.
         ' The whole line is replaced, including anything else on it.
