@@ -117,7 +117,7 @@ Public Class fclsMain
     End Sub
     Private Sub numHudView_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numHudView.ValueChanged
         Dim fltRad As Single = PitchToRadian(Me.numHudView.Value)
-        Me.lblPitchInfo.Text = (Format(fltRad, "#0.00") & " rad")
+        Me.lblPitchInfo.Text = Format(fltRad, "#0.00") & " rad"
     End Sub
     Private Sub SetVersion()
         Dim UpdaterVersion As String = Application.ProductVersion
@@ -220,9 +220,9 @@ Public Class fclsMain
                 Catch
                     strFalconDir = ""
                 End Try
-                Me.lblFalconLoc.Text = (strFalconDir)
+                Me.lblFalconLoc.Text = strFalconDir
             Else
-                Me.lblFalconLoc.Text = ("")
+                Me.lblFalconLoc.Text = ""
             End If
         End If
         Call FalconVer()
@@ -245,7 +245,7 @@ Public Class fclsMain
             FoundKeyName = MajorPart & "." & MinorPart
         End If
         ' On a first run without the exe, Build is still 0, so this shows "4.32.x.0".
-        Me.lblVersion.Text = (Ver) & "." & Build & ""
+        Me.lblVersion.Text = Ver & "." & Build
     End Sub
     Private Sub FalconCurTheater()
         Dim RegCount As Integer = 0
@@ -674,7 +674,7 @@ Public Class fclsMain
         ' comes from the culture set in Load.
         strNew = Format(Me.numHudView.Value, "#0.0")
         WriteLines(blankLineStart) = ""
-        WriteLines(blankLineStart + 1) = ("//HUD only view, position")
+        WriteLines(blankLineStart + 1) = "//HUD only view, position"
         WriteLines(blankLineStart + 2) = "hudview_pitch " + strNew + ";"
         WriteLines(blankLineStart + 3) = ""
 
@@ -887,7 +887,7 @@ Public Class fclsMain
         'Set our new line(s)
 
         WriteLines(blankLineStart) = ""
-        WriteLines(blankLineStart + 1) = ("//HUD only view, FOV")
+        WriteLines(blankLineStart + 1) = "//HUD only view, FOV"
         ' Written as a whole number, e.g. "hudview_fov 60;", since numFov has no decimal places.
         ' Its range is 30 to 360 in steps of 10.
         WriteLines(blankLineStart + 2) = "hudview_fov " & Me.numFov.Value & ";"
@@ -1080,7 +1080,7 @@ Public Class fclsMain
         'Set our new line(s)
 
         WriteLines(blankLineStart) = ""
-        WriteLines(blankLineStart + 1) = ("//HUD only view, Tint color")
+        WriteLines(blankLineStart + 1) = "//HUD only view, Tint color"
         ' Written as a plain decimal integer, the value chosen in cboTint_SelectedIndexChanged.
         WriteLines(blankLineStart + 2) = "hudview_tint_color " & TintColor & ";"
         WriteLines(blankLineStart + 3) = ""
