@@ -338,7 +338,7 @@ Public Class fclsMain
         Dim NextLine As String
         Dim res As Integer
         Dim name As String
-        Dim lastname As String
+        Dim key As String
         Dim tmpDir As String
         ' Without a found executable this returns before arrTdf or arrTheaters are touched, so
         ' both keep what they held.
@@ -406,7 +406,7 @@ Public Class fclsMain
                         ' are compared case-sensitively.
                         If NextLine.Length > 1 Then
                             'a line with content
-                            lastname = FirstWord(NextLine)
+                            key = FirstWord(NextLine)
                             res = FirstSpace(NextLine)
                             If res <> -1 Then
                                 name = Mid(NextLine, res + 1, NextLine.Length)
@@ -415,14 +415,14 @@ Public Class fclsMain
                             End If
                         Else
                             'empty line
-                            lastname = ""
+                            key = ""
                         End If
                         'get theater name so we can give settings like dirs
-                        If lastname = "name" Then
+                        If key = "name" Then
                             arrTheaters(i).Name = name
                         End If
                         'get campaigndir setting
-                        If lastname = "campaigndir" Then
+                        If key = "campaigndir" Then
                             name = Replace(name, "/", "\")
                             ' Example: "terrdata/foo" becomes <falcon>\data\terrdata\foo\. An
                             ' empty value throws here, and the Catch below then stops reading this
@@ -431,19 +431,19 @@ Public Class fclsMain
                             arrTheaters(i).campaigndir = strFalconDir & "\data\" & name
                         End If
                         'get objectdir setting
-                        If lastname = "objectdir" Then
+                        If key = "objectdir" Then
                             name = Replace(name, "/", "\")
                             If Mid(name, name.Length, 1) <> "\" Then name = name & "\"
                             arrTheaters(i).objectdir = strFalconDir & "\data\" & name
                         End If
                         'get terraindir setting
-                        If lastname = "terraindir" Then
+                        If key = "terraindir" Then
                             name = Replace(name, "/", "\")
                             If Mid(name, name.Length, 1) <> "\" Then name = name & "\"
                             arrTheaters(i).terraindir = strFalconDir & "\data\" & name
                         End If
                         'get artdir setting
-                        If lastname = "artdir" Then
+                        If key = "artdir" Then
                             name = Replace(name, "/", "\")
                             If Mid(name, name.Length, 1) <> "\" Then name = name & "\"
                             ' This test depends on line order. If artdir comes before the name
